@@ -120,8 +120,16 @@ Public Class frmMain
             Timer1.Enabled = True
         End If
     End Sub
+    ''' <summary>
+    ''' Starts the first phase of Timer: the search for the Logger32 window.
+    ''' </summary>
+    Private Sub connectToLogger32()
+        Timer.Interval = isLogger32There
+        Timer.Enabled = True
+    End Sub
+
     Public Sub LogIn()
-        WebBrowser1.Navigate("https://xmldata.qrz.com/xml/?username=" + userName + ";password=" + passWord)
+        WebBrowser1.Navigate(My.Settings.QRZServer + "?username=" + userName + ";password=" + passWord)
     End Sub
 
     ''' <summary>
@@ -366,7 +374,7 @@ Public Class frmMain
         TextBox1.Text = ""
         ' idString is the session key from the last login reply. An expired key is handled by the
         ' session-timeout branch of WebBrowser1_DocumentCompleted.
-        WebBrowser1.Navigate("https://xmldata.qrz.com/xml/current/?s=" + idString + ";" + callString)
+        WebBrowser1.Navigate(My.Settings.QRZServer + "current/?s=" + idString + ";" + callString)
     End Sub
 
     ''' <summary>
@@ -685,36 +693,42 @@ Public Class frmMain
     End Sub
 
     Private Sub NameToolStripMenuItem_CheckedChanged(sender As Object, e As System.EventArgs) Handles NameToolStripMenuItem.CheckedChanged
+        fieldStyle()
         If NameToolStripMenuItem.Checked = True Then
         Else
         End If
     End Sub
 
     Private Sub QTHToolStripMenuItem_CheckedChanged(sender As Object, e As System.EventArgs) Handles QTHToolStripMenuItem.CheckedChanged
+        fieldStyle()
         If QTHToolStripMenuItem.Checked = True Then
         Else
         End If
     End Sub
 
     Private Sub StateToolStripMenuItem_CheckedChanged(sender As Object, e As System.EventArgs) Handles StateToolStripMenuItem.CheckedChanged
+        fieldStyle()
         If StateToolStripMenuItem.Checked = True Then
         Else
         End If
     End Sub
 
     Private Sub CountyToolStripMenuItem_CheckedChanged(sender As Object, e As System.EventArgs) Handles CountyToolStripMenuItem.CheckedChanged
+        fieldStyle()
         If CountyToolStripMenuItem.Checked = True Then
         Else
         End If
     End Sub
 
     Private Sub GridsquareToolStripMenuItem_CheckedChanged(sender As Object, e As System.EventArgs) Handles GridsquareToolStripMenuItem.CheckedChanged
+        fieldStyle()
         If GridsquareToolStripMenuItem.Checked = True Then
         Else
         End If
     End Sub
 
     Private Sub IOTAToolStripMenuItem_CheckedChanged(sender As Object, e As System.EventArgs) Handles IOTAToolStripMenuItem.CheckedChanged
+        fieldStyle()
         If IOTAToolStripMenuItem.Checked = True Then
         Else
         End If
