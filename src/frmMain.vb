@@ -9,7 +9,7 @@ Public Class frmMain
         If m.Msg = L32Msg Then
             Select Case m.WParam
                 Case 0          'reply to "RegisterWindowMessage(Logger32)"
-                    Label2.Text = Label2.Text + "" + vbNewLine + "Logger32 replied with " + m.LParam
+                    Label2.Text = Label2.Text + "" + vbNewLine + "Logger32 replied with " + CStr(m.LParam)
                     ' An LParam of 0 means the logbook refused this message name. Timer_Tick then
                     ' tries the next name after rejectRetry milliseconds.
                     If m.LParam = 0 Then
