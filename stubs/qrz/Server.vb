@@ -21,6 +21,7 @@ Module Server
             Dim context As HttpListenerContext = listener.GetContext()
             Dim reply As String = Answer(context.Request.Url)
             Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes(reply)
+            context.Response.KeepAlive = False
             context.Response.ContentType = If(reply.StartsWith("<html>"), "text/html", "text/xml")
             context.Response.OutputStream.Write(bytes, 0, bytes.Length)
             context.Response.Close()

@@ -1,6 +1,6 @@
 ' Stand-in for the browser engine that Mono's WebBrowser control loads when MONO_BROWSER_ENGINE is
 ' webkit (none is installed here). It renders nothing: Navigate fetches the address over HTTP and,
-' once the reply is in, raises LoadFinished on the UI thread with the reply's text (or the error's)
+' once the reply is in, raises LoadFinished on the control's UI thread with the reply's text (or the error's)
 ' as the text of the document's body. It must lie beside the .exe of the running process.
 
 ''' <summary>
@@ -29,6 +29,7 @@ Public Class BrowserProxy
     Implements IRemotingTypeInfo
 
     Private loadFinished As LoadFinishedEventHandler
+    Private owner As Control
     Private bodyText As String = ""
 
     Public Sub New(serverType As Type)
@@ -49,7 +50,10 @@ Public Class BrowserProxy
         Dim method As Reflection.MethodInfo = CType(callMsg.MethodBase, Reflection.MethodInfo)
         Dim result As Object = Nothing
         Select Case callMsg.MethodName
-            Case "Load", "get_Initialized"
+            Case "Load"
+                owner = Control.FromHandle(CType(callMsg.Args(0), IntPtr))
+                result = True
+            Case "get_Initialized"
                 result = True
             Case "get_Navigation", "get_Document", "get_Body"
                 result = GetTransparentProxy()
@@ -65,15 +69,24 @@ Public Class BrowserProxy
         Return New ReturnMessage(result, Nothing, 0, callMsg.LogicalCallContext, callMsg)
     End Function
 
-    ' WebClient raises its completion on the UI thread that called Go.
+    ' The reply is fetched on a pool thread and handed to the UI thread of the control that loaded
+    ' this engine.
     Private Sub Fetch(url As String)
-        Dim client As New WebClient()
-        AddHandler client.DownloadStringCompleted,
-            Sub(sender As Object, e As DownloadStringCompletedEventArgs)
-                bodyText = If(e.Error Is Nothing, e.Result, e.Error.Message)
-                If loadFinished IsNot Nothing Then loadFinished(GetTransparentProxy(), New LoadFinishedEventArgs(url))
-                client.Dispose()
-            End Sub
-        client.DownloadStringAsync(New Uri(url))
+        Threading.ThreadPool.QueueUserWorkItem(
+            Sub()
+                Dim text As String
+                Try
+                    Using client As New WebClient()
+                        text = client.DownloadString(url)
+                    End Using
+                Catch e As WebException
+                    text = e.Message
+                End Try
+                owner.BeginInvoke(New Action(
+                    Sub()
+                        bodyText = text
+                        If loadFinished IsNot Nothing Then loadFinished(GetTransparentProxy(), New LoadFinishedEventArgs(url))
+                    End Sub))
+            End Sub)
     End Sub
 End Class
