@@ -46,6 +46,7 @@ Friend Class Running
                                 Logger32.Show()
                                 shown.Set()
                                 GetType(frmMain).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}})
+                                If Not Logger32.IsDisposed Then Application.Run(Logger32)
                             End Sub)
         thread.SetApartmentState(ApartmentState.STA)
         thread.IsBackground = True
@@ -94,6 +95,25 @@ Friend Class Running
                Logger32.AdifBox.Text = record
                Logger32.Controls.OfType(Of FlowLayoutPanel)().First().Controls.OfType(Of Button)().First().PerformClick()
            End Sub)
+    End Sub
+
+    ''' <summary>Logger32 posts a message with these parameters to LookupQRZ.</summary>
+    Public Sub Post(wParam As Integer, lParam As Integer)
+        Ui(Sub()
+               Logger32.WParamBox.Text = CStr(wParam)
+               Logger32.LParamBox.Text = CStr(lParam)
+               Logger32.Controls.OfType(Of FlowLayoutPanel)().First().Controls.OfType(Of Button)().Last().PerformClick()
+           End Sub)
+    End Sub
+
+    ''' <summary>True when Logger32 has listed a message of the registered id with these parameters.</summary>
+    Public Function Listed(wParam As Integer, lParam As Integer) As Boolean
+        Return Ui(Function() Logger32.Messages.Items.Contains("message " & L32Msg & ": wParam " & wParam & ", lParam " & lParam))
+    End Function
+
+    ''' <summary>A mouse click on a label.</summary>
+    Public Sub ClickOn(label As Control)
+        Ui(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(label, {EventArgs.Empty}))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
