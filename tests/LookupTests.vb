@@ -64,13 +64,17 @@ Public Class LookupTests
     <Fact>
     Public Sub TheFieldMenuChoosesTheFieldsAndBordersTheirLabels()
         Using run = Started()
-            run.Ui(Sub()
-                       run.Main.NameToolStripMenuItem.PerformClick()
-                       run.Main.CountyToolStripMenuItem.PerformClick()
-                   End Sub)
-            Dim l As frmLookup = run.Lookup
-            Assert.Equal({BorderStyle.None, BorderStyle.FixedSingle, BorderStyle.FixedSingle, BorderStyle.None, BorderStyle.FixedSingle, BorderStyle.FixedSingle},
-                         run.Ui(Function() {l.Label4, l.Label5, l.Label6, l.Label7, l.Label9, l.Label10}.Select(Function(c) c.BorderStyle).ToArray()))
+            Dim m As frmMain = run.Main, l As frmLookup = run.Lookup
+            Dim items = {m.NameToolStripMenuItem, m.QTHToolStripMenuItem, m.StateToolStripMenuItem, m.CountyToolStripMenuItem, m.GridsquareToolStripMenuItem, m.IOTAToolStripMenuItem}
+            Dim labels = {l.Label4, l.Label5, l.Label6, l.Label7, l.Label9, l.Label10}
+            For i = 0 To 5
+                run.Ui(Sub() items(i).PerformClick())
+                Assert.Equal(BorderStyle.None, run.Ui(Function() labels(i).BorderStyle))
+            Next
+            For Each i In {1, 2, 4, 5}
+                run.Ui(Sub() items(i).PerformClick())
+                Assert.Equal(BorderStyle.FixedSingle, run.Ui(Function() labels(i).BorderStyle))
+            Next
             LookUp(run, "W1AW")
             Assert.Equal("<APP_QSO_LOOKUP:0><QTH: 9>Newington<STATE: 2>CT<GRIDSQUARE: 6>FN31pr<IOTA: 0><EOR>", run.Ui(Function() run.Logger32.EntryBox.Text))
         End Using
