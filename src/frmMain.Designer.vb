@@ -267,9 +267,9 @@ Partial Class frmMain
         '
         'ToolStripMenuItem2
         '
+        Me.ToolStripMenuItem2.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ToolStripMenuItem2.Checked = My.MySettings.Default.ShowAll
         Me.ToolStripMenuItem2.CheckOnClick = True
-        Me.ToolStripMenuItem2.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
         Me.ToolStripMenuItem2.Size = New System.Drawing.Size(237, 22)
         Me.ToolStripMenuItem2.Text = "Show all fields"

@@ -421,10 +421,11 @@ Public Class frmMain
                 TransferAll()
             End If
             AppActivate("Logger32")
-        Else
-            ' Any reply that is neither a listed error nor contains "<Callsign>" is treated as a
-            ' login reply. It must contain both <Key> and <SubExp>. If either tag is missing, the
-            ' computed length is negative and Mid throws.
+        ElseIf InStr(TextBox1.Text, "<Key>") Then
+            ' A reply with <Key> that is neither a listed error nor contains "<Callsign>" is
+            ' treated as a login reply. Any other reply, such as another error, stays only in
+            ' TextBox1. A login reply must also contain <SubExp>; without it, the computed length
+            ' is negative and Mid throws.
             posFrom = InStr(TextBox1.Text, "<Key>")
             ' 5 is the length of "<Key>", so posFrom now points at the first character of the
             ' session key.
@@ -439,10 +440,10 @@ Public Class frmMain
             posTo = InStr(TextBox1.Text, "</SubExp>")
             lenExpDate = posTo - posFrom
             ExpDateString = Mid(TextBox1.Text, posFrom, lenExpDate)
-            ' The expiry text must split on spaces into at least five parts. Elements 1, 2 and 4
-            ' are kept.
+            ' When the expiry text splits on spaces into at least five parts, elements 1, 2 and 4
+            ' are kept. Other text, such as "non-subscriber", is shown as it is.
             strArryDate = Split(ExpDateString, " ")
-            ExpDateString = strArryDate(1) + " " + strArryDate(2) + " " + strArryDate(4)
+            If UBound(strArryDate) >= 4 Then ExpDateString = strArryDate(1) + " " + strArryDate(2) + " " + strArryDate(4)
             Label5.BackColor = Color.LightGreen
             ToolStripMenuItem1.Text = "Exp Date: " + ExpDateString
         End If

@@ -84,6 +84,19 @@ Public Class LinkTests
     End Sub
 
     <Fact>
+    Public Sub ASessionKeyTheServiceDoesNotKnowIsOnlyShownInTheDebugPanel()
+        Using run As New Running()
+            run.WaitForLogin()
+            run.WaitForLogger32()
+            idString = "unknown"
+            run.SendRecord("<APP_QSO_LOOKUP:4>W1AW<EOR>")
+            run.WaitFor(Function() run.Main.TextBox1.Text.Contains("<Error>Invalid session key</Error>"))
+            Assert.Equal("Searching W1AW", run.Ui(Function() run.Main.Label4.Text))
+            Assert.Equal("unknown", idString)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheXReleasesLogger32AndKeepsTheMenuChoices()
         Using run As New Running()
             run.WaitForLogger32()

@@ -15,13 +15,14 @@ Friend Class Running
     Private Shared failure As Exception
 
     ''' <summary>
-    ''' Starts the QRZ stand-in on port 8053, with the account N0CALL/secret
-    ''' (sessions end after lookups when given), then LookupQRZ with that account and every menu
-    ''' choice ticked but "Always show lookup window", each as configure leaves it.
+    ''' Starts the QRZ stand-in on port 8053, with the account N0CALL/secret (sessions end after
+    ''' lookups when given; subExp is its subscription expiry when given), then LookupQRZ with that
+    ''' account and every menu choice ticked but "Always show lookup window", each as configure
+    ''' leaves it.
     ''' </summary>
-    Public Sub New(Optional refusals As Integer = 0, Optional password As String = "secret", Optional lookups As Integer = 0, Optional configure As Action(Of MySettings) = Nothing)
+    Public Sub New(Optional refusals As Integer = 0, Optional password As String = "secret", Optional lookups As Integer = 0, Optional configure As Action(Of MySettings) = Nothing, Optional subExp As String = "")
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
-        qrz = Process.Start(New ProcessStartInfo("mono", IO.Path.Combine(folder, "qrz.exe") & " 8053 N0CALL secret " & If(lookups > 0, CStr(lookups), "")) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        qrz = Process.Start(New ProcessStartInfo("mono", IO.Path.Combine(folder, "qrz.exe") & " 8053 N0CALL secret " & If(lookups > 0, lookups, Integer.MaxValue) & " " & subExp) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         qrz.StandardOutput.ReadLine()
         ' The shared values as a new process has them.
         For Each field In GetType(Globals).GetFields()
@@ -73,7 +74,7 @@ Friend Class Running
     ''' <summary>Waits for a condition checked on the UI thread; fails on its timeout or on an error there.</summary>
     Public Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10)
         Dim deadline As Date = Date.Now.AddSeconds(seconds)
-        Do Until Ui(condition)
+        Do Until Ui(condition) AndAlso failure Is Nothing
             If failure IsNot Nothing Then Throw New Exception("LookupQRZ failed", failure)
             If Date.Now > deadline Then Throw New TimeoutException()
             Thread.Sleep(50)

@@ -19,8 +19,9 @@ Public Class StartTests
 
     <Fact>
     Public Sub WithoutCredentialsTheSetupWindowOpensAndKeepsWhatIsTyped()
-        Using run As New Running(password:="")
+        Using run As New Running(password:="", configure:=Sub(s) s.ShowAll = False)
             Assert.Equal("Setup Username/Password", run.Ui(Function() run.Main.Label4.Text))
+            Assert.False(run.Ui(Function() run.Main.ToolStripMenuItem2.Checked))
             Dim setup As frmSetup = run.Ui(Function() Application.OpenForms.OfType(Of frmSetup)().Single())
             run.Ui(Sub()
                        setup.TextBox1.Text = "K1ABC"
@@ -40,6 +41,10 @@ Public Class StartTests
             Assert.Equal("Exp Date: Dec 15 2027", run.Ui(Function() run.Main.ToolStripMenuItem1.Text))
             Assert.Equal(32, idString.Length)
             Assert.Equal(Color.LightGreen, run.Ui(Function() run.Main.Label5.BackColor))
+        End Using
+        Using run As New Running(subExp:="non-subscriber")
+            run.WaitForLogin()
+            Assert.Equal("Exp Date: non-subscriber", run.Ui(Function() run.Main.ToolStripMenuItem1.Text))
         End Using
     End Sub
 

@@ -1,18 +1,21 @@
 ' Stand-in for the QRZ.com XML service, which cannot be reached here: a small HTTP server on
 ' 127.0.0.1 that answers the login, callsign and biography requests of LookupQRZ from qrz-data.xml
 ' and from the one account named on its command line.
-'   qrz PORT USERNAME PASSWORD [LOOKUPS]   (LOOKUPS: a session ends after that many lookups)
+'   qrz PORT USERNAME PASSWORD [LOOKUPS] [SUBEXP]   (LOOKUPS: a session ends after that many
+'   lookups; SUBEXP: the account's subscription expiry, "non-subscriber" for none)
 Module Server
     Private ReadOnly sessions As New Dictionary(Of String, Integer)
     Private data As XElement
     Private userName, passWord As String
     Private lookups As Integer = Integer.MaxValue
+    Private subExp As String
 
     Sub Main(args As String())
         userName = args(1)
         passWord = args(2)
         If args.Length > 3 Then lookups = CInt(args(3))
         data = XElement.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "qrz-data.xml"))
+        subExp = If(args.Length > 4, args(4), data.Element("SubExp").Value)
         Dim listener As New HttpListener()
         listener.Prefixes.Add("http://127.0.0.1:" & args(0) & "/")
         listener.Start()
@@ -41,11 +44,12 @@ Module Server
             SyncLock sessions
                 sessions(key) = 0
             End SyncLock
-            Return Reply("<Key>" & key & "</Key><SubExp>" & data.Element("SubExp").Value & "</SubExp>")
+            Return Reply("<Key>" & key & "</Key><SubExp>" & subExp & "</SubExp>")
         End If
         Dim s As String = query("s")
         SyncLock sessions
-            If s Is Nothing OrElse Not sessions.ContainsKey(s) OrElse sessions(s) >= lookups Then Return Reply("<Error>Session Timeout</Error>")
+            If s Is Nothing OrElse Not sessions.ContainsKey(s) Then Return Reply("<Error>Invalid session key</Error>")
+            If sessions(s) >= lookups Then Return Reply("<Error>Session Timeout</Error>")
         End SyncLock
         Dim wanted As String = If(query("callsign"), query("html"))
         Dim record As XElement = data.Elements("Callsign").FirstOrDefault(Function(c) String.Equals(c.Element("call").Value, wanted, StringComparison.OrdinalIgnoreCase))

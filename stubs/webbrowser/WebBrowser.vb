@@ -85,7 +85,13 @@ Public Class BrowserProxy
                 owner.BeginInvoke(New Action(
                     Sub()
                         bodyText = text
-                        If loadFinished IsNot Nothing Then loadFinished(GetTransparentProxy(), New LoadFinishedEventArgs(url))
+                        ' An error in the page's handlers goes where one from the message loop goes;
+                        ' Mono would keep it in the unread result of BeginInvoke.
+                        Try
+                            If loadFinished IsNot Nothing Then loadFinished(GetTransparentProxy(), New LoadFinishedEventArgs(url))
+                        Catch e As System.Exception
+                            Application.OnThreadException(e)
+                        End Try
                     End Sub))
             End Sub)
     End Sub
