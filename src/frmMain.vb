@@ -285,7 +285,7 @@ Public Class frmMain
                     End If
                 ElseIf posCallUpdate <> 0 Then
                     flagUpdate = True
-                    frmLookup.Label1.BackColor = System.Drawing.Color.FromArgb(CType((CType(192, Byte)), Integer), CType((CType(192, Byte)), Integer), CType((CType(255, Byte)), Integer))
+                    frmLookup.Label1.BackColor = System.Drawing.Color.FromArgb(192, 192, 255)
                     frmLookup.Label1.Enabled = True
                     ' "<APP_QSO_UPDATE:" is 16 characters long, so the length starts at 17. With
                     ' one digit, ">" is at 18 and the call starts at 19. With two digits, the call
@@ -303,7 +303,7 @@ Public Class frmMain
                     Search()
                 ElseIf posCallLookup <> 0 Then
                     flagLookup = True
-                    frmLookup.Label1.BackColor = System.Drawing.Color.FromArgb(CType((CType(192, Byte)), Integer), CType((CType(192, Byte)), Integer), CType((CType(255, Byte)), Integer))
+                    frmLookup.Label1.BackColor = System.Drawing.Color.FromArgb(192, 192, 255)
                     frmLookup.Label1.Enabled = True
                     ' Same layout as the update record, since "<APP_QSO_LOOKUP:" is also 16
                     ' characters long.
@@ -603,13 +603,13 @@ Public Class frmMain
             flagBio = False
         Else
             strBio = "Biography for " + strCall
-            frmLookup.Label17.BackColor = Color.FromArgb(CType((CType(192, Byte)), Integer), CType((CType(192, Byte)), Integer), CType((CType(255, Byte)), Integer))
+            frmLookup.Label17.BackColor = Color.FromArgb(192, 192, 255)
             frmLookup.Label17.Enabled = True
             flagBio = True
         End If
         frmLookup.Label1.Text = strCall
         If posCallUpdate <> 0 Then
-            frmLookup.Label1.BackColor = System.Drawing.Color.FromArgb(CType((CType(192, Byte)), Integer), CType((CType(192, Byte)), Integer), CType((CType(255, Byte)), Integer))
+            frmLookup.Label1.BackColor = System.Drawing.Color.FromArgb(192, 192, 255)
             frmLookup.Label1.Enabled = True
         End If
     End Sub
