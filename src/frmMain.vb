@@ -9,7 +9,7 @@ Public Class frmMain
         If m.Msg = L32Msg Then
             Select Case m.WParam
                 Case 0          'reply to "RegisterWindowMessage(Logger32)"
-                    Label2.Text = Label2.Text + "" + vbNewLine + "Logger32 replied with " + CStr(m.LParam)
+                    Label2.Text = Label2.Text + vbNewLine + "Logger32 replied with " + CStr(m.LParam)
                     ' An LParam of 0 means the logbook refused this message name. Timer_Tick then
                     ' tries the next name after rejectRetry milliseconds.
                     If m.LParam = 0 Then
@@ -46,11 +46,9 @@ Public Class frmMain
 
     Private Sub Command1_Click(eventSender As Object, eventArgs As EventArgs) Handles Command1.Click
         'send command line text to Logger32 to simulate manual entry keystrokes
-        Dim msg As String
-        msg = sndText.Text
         ' Sent only when there is text and the logbook text box handle has arrived through WndProc
         ' reply 3.
-        If Len(msg) > 0 And Logger32TextBoxhWnd <> 0 Then SendMessage(Logger32TextBoxhWnd, 12, 0, msg)
+        If Len(sndText.Text) > 0 And Logger32TextBoxhWnd <> 0 Then SendMessage(Logger32TextBoxhWnd, 12, 0, sndText.Text)
         ' AppActivate throws if no window titled "Logger32" exists.
         AppActivate("Logger32")         'return to Logger32
     End Sub
@@ -202,15 +200,12 @@ Public Class frmMain
     ''' </summary>
     Private Sub Timer_Tick(eventSender As Object, eventArgs As EventArgs) Handles Timer.Tick
         If Timer.Interval = isLogger32There Then        ' establishes logger32
-            Dim clsName As String = Nothing
-            Dim winName As String = "Logger32"
-            L32hWnd = FindWindow(clsName, winName)
+            L32hWnd = FindWindow(Nothing, "Logger32")
             ' Returns with the timer still running, so the window search repeats on every tick
             ' until the window appears.
             If L32hWnd = 0 Then Exit Sub
             Timer.Enabled = False
-            winName = "Logger32 1"
-            L32Msg = RegisterWindowMessage(winName)
+            L32Msg = RegisterWindowMessage("Logger32 1")
             tBuffer = "Logger32 1"
             PostMessage(L32hWnd, L32Msg, 1, GhW)
         Else
