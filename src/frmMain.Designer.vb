@@ -48,9 +48,9 @@ Partial Class frmMain
         Me.CountyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GridsquareToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.IOTAToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ShowAllFieldsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OverWriteOnLogbookUpdateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExpDateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.LookupHamQTHVer100ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
@@ -184,7 +184,7 @@ Partial Class frmMain
         'ContextMenuStrip1
         '
         Me.ContextMenuStrip1.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SetupToolStripMenuItem, Me.AlwaysShowLookupWindowToolStripMenuItem, Me.AutoTransferToolStripMenuItem, Me.FieldToolStripMenuItem, Me.ToolStripMenuItem2, Me.OverWriteOnLogbookUpdateToolStripMenuItem, Me.ToolStripMenuItem1, Me.LookupHamQTHVer100ToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SetupToolStripMenuItem, Me.AlwaysShowLookupWindowToolStripMenuItem, Me.AutoTransferToolStripMenuItem, Me.FieldToolStripMenuItem, Me.ShowAllFieldsToolStripMenuItem, Me.OverWriteOnLogbookUpdateToolStripMenuItem, Me.ExpDateToolStripMenuItem, Me.LookupHamQTHVer100ToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(238, 180)
         '
@@ -265,14 +265,14 @@ Partial Class frmMain
         Me.IOTAToolStripMenuItem.Size = New System.Drawing.Size(136, 22)
         Me.IOTAToolStripMenuItem.Text = "IOTA"
         '
-        'ToolStripMenuItem2
+        'ShowAllFieldsToolStripMenuItem
         '
-        Me.ToolStripMenuItem2.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.ToolStripMenuItem2.Checked = My.MySettings.Default.ShowAll
-        Me.ToolStripMenuItem2.CheckOnClick = True
-        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
-        Me.ToolStripMenuItem2.Size = New System.Drawing.Size(237, 22)
-        Me.ToolStripMenuItem2.Text = "Show all fields"
+        Me.ShowAllFieldsToolStripMenuItem.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ShowAllFieldsToolStripMenuItem.Checked = My.MySettings.Default.ShowAll
+        Me.ShowAllFieldsToolStripMenuItem.CheckOnClick = True
+        Me.ShowAllFieldsToolStripMenuItem.Name = "ShowAllFieldsToolStripMenuItem"
+        Me.ShowAllFieldsToolStripMenuItem.Size = New System.Drawing.Size(237, 22)
+        Me.ShowAllFieldsToolStripMenuItem.Text = "Show all fields"
         '
         'OverWriteOnLogbookUpdateToolStripMenuItem
         '
@@ -282,11 +282,11 @@ Partial Class frmMain
         Me.OverWriteOnLogbookUpdateToolStripMenuItem.Size = New System.Drawing.Size(237, 22)
         Me.OverWriteOnLogbookUpdateToolStripMenuItem.Text = "Over write on Logbook update"
         '
-        'ToolStripMenuItem1
+        'ExpDateToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(237, 22)
-        Me.ToolStripMenuItem1.Text = "Exp date"
+        Me.ExpDateToolStripMenuItem.Name = "ExpDateToolStripMenuItem"
+        Me.ExpDateToolStripMenuItem.Size = New System.Drawing.Size(237, 22)
+        Me.ExpDateToolStripMenuItem.Text = "Exp date"
         '
         'LookupHamQTHVer100ToolStripMenuItem
         '
@@ -421,7 +421,7 @@ Partial Class frmMain
     Friend WithEvents IOTAToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OverWriteOnLogbookUpdateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LookupHamQTHVer100ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExpDateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowAllFieldsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

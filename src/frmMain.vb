@@ -111,7 +111,7 @@ Public Class frmMain
             CountyToolStripMenuItem.Checked = My.Settings.USCounty
             GridsquareToolStripMenuItem.Checked = My.Settings.Gridsquare
             IOTAToolStripMenuItem.Checked = My.Settings.IOTA
-            ToolStripMenuItem2.Checked = My.Settings.ShowAll
+            ShowAllFieldsToolStripMenuItem.Checked = My.Settings.ShowAll
             flagUpdate = False
             flagLookup = False
             LogIn()
@@ -181,7 +181,7 @@ Public Class frmMain
         My.Settings.USCounty = CountyToolStripMenuItem.Checked
         My.Settings.Gridsquare = GridsquareToolStripMenuItem.Checked
         My.Settings.IOTA = IOTAToolStripMenuItem.Checked
-        My.Settings.ShowAll = ToolStripMenuItem2.Checked
+        My.Settings.ShowAll = ShowAllFieldsToolStripMenuItem.Checked
         My.Settings.OverWrite = OverWriteOnLogbookUpdateToolStripMenuItem.Checked
         frmSetup.Close()
         frmLookup.Close()
@@ -399,7 +399,7 @@ Public Class frmMain
             ReadData()
             Label4.Text = strCall + " found"
             frmLookup.Show()
-            If ToolStripMenuItem2.Checked Then
+            If ShowAllFieldsToolStripMenuItem.Checked Then
                 ' 201 is the height that shows all fields; 119 is the compact height.
                 frmLookup.Height = 201
             Else : frmLookup.Height = 119
@@ -440,7 +440,7 @@ Public Class frmMain
             strArryDate = Split(ExpDateString, " ")
             If UBound(strArryDate) >= 4 Then ExpDateString = strArryDate(1) + " " + strArryDate(2) + " " + strArryDate(4)
             Label5.BackColor = Color.LightGreen
-            ToolStripMenuItem1.Text = "Exp Date: " + ExpDateString
+            ExpDateToolStripMenuItem.Text = "Exp Date: " + ExpDateString
         End If
     End Sub
 
@@ -730,8 +730,8 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
-        If ToolStripMenuItem2.Checked = True Then
+    Private Sub ShowAllFieldsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShowAllFieldsToolStripMenuItem.Click
+        If ShowAllFieldsToolStripMenuItem.Checked = True Then
             frmLookup.Height = 201
         Else
             frmLookup.Height = 119

@@ -83,9 +83,9 @@ Public Class LookupTests
     <Fact>
     Public Sub ShowAllFieldsSetsTheLookupWindowsHeight()
         Using run As New Running()
-            run.Ui(Sub() run.Main.ToolStripMenuItem2.PerformClick())
+            run.Ui(Sub() run.Main.ShowAllFieldsToolStripMenuItem.PerformClick())
             Assert.Equal(119, run.Ui(Function() run.Lookup.Height))
-            run.Ui(Sub() run.Main.ToolStripMenuItem2.PerformClick())
+            run.Ui(Sub() run.Main.ShowAllFieldsToolStripMenuItem.PerformClick())
             Assert.Equal(201, run.Ui(Function() run.Lookup.Height))
         End Using
     End Sub

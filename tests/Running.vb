@@ -82,7 +82,7 @@ Friend Class Running
     End Sub
 
     Public Sub WaitForLogin()
-        WaitFor(Function() Main.ToolStripMenuItem1.Text.StartsWith("Exp Date"))
+        WaitFor(Function() Main.ExpDateToolStripMenuItem.Text.StartsWith("Exp Date"))
     End Sub
 
     ''' <summary>Waits until LookupQRZ has Logger32's entry box: the whole handshake.</summary>

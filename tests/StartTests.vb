@@ -9,7 +9,7 @@ Public Class StartTests
                                             End Sub)
             Assert.False(run.Ui(Function() run.Main.IOTAToolStripMenuItem.Checked))
             Assert.True(run.Ui(Function() run.Main.GridsquareToolStripMenuItem.Checked))
-            Assert.False(run.Ui(Function() run.Main.ToolStripMenuItem2.Checked))
+            Assert.False(run.Ui(Function() run.Main.ShowAllFieldsToolStripMenuItem.Checked))
             Assert.Equal(FormBorderStyle.None, run.Ui(Function() run.Main.FormBorderStyle))
             Assert.Equal(New Point(40, 30), run.Ui(Function() run.Main.Location))
             Assert.True(run.Ui(Function() run.Main.Timer.Enabled))
@@ -21,7 +21,7 @@ Public Class StartTests
     Public Sub WithoutCredentialsTheSetupWindowOpensAndKeepsWhatIsTyped()
         Using run As New Running(password:="", configure:=Sub(s) s.ShowAll = False)
             Assert.Equal("Setup Username/Password", run.Ui(Function() run.Main.Label4.Text))
-            Assert.False(run.Ui(Function() run.Main.ToolStripMenuItem2.Checked))
+            Assert.False(run.Ui(Function() run.Main.ShowAllFieldsToolStripMenuItem.Checked))
             Dim setup As frmSetup = run.Ui(Function() Application.OpenForms.OfType(Of frmSetup)().Single())
             run.Ui(Sub()
                        setup.TextBox1.Text = "K1ABC"
@@ -38,13 +38,13 @@ Public Class StartTests
     Public Sub LoginKeepsTheSessionKeyAndShowsTheExpiryDate()
         Using run As New Running()
             run.WaitForLogin()
-            Assert.Equal("Exp Date: Dec 15 2027", run.Ui(Function() run.Main.ToolStripMenuItem1.Text))
+            Assert.Equal("Exp Date: Dec 15 2027", run.Ui(Function() run.Main.ExpDateToolStripMenuItem.Text))
             Assert.Equal(32, idString.Length)
             Assert.Equal(Color.LightGreen, run.Ui(Function() run.Main.Label5.BackColor))
         End Using
         Using run As New Running(subExp:="non-subscriber")
             run.WaitForLogin()
-            Assert.Equal("Exp Date: non-subscriber", run.Ui(Function() run.Main.ToolStripMenuItem1.Text))
+            Assert.Equal("Exp Date: non-subscriber", run.Ui(Function() run.Main.ExpDateToolStripMenuItem.Text))
         End Using
     End Sub
 
